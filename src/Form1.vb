@@ -60,10 +60,10 @@ Public Class Form1
         If myMemberUrl.ToUpper.StartsWith("HTTP://") = False And myMemberUrl.ToUpper.StartsWith("HTTPS://") = False Then myMemberUrl = "http://" & myMemberUrl
         If myMemberUrl.EndsWith("/") = False Then myMemberUrl = myMemberUrl & "/"
         myMemberUrl = myMemberUrl & "FindFaceFileNameByMemberName.aspx"
-        If myPath.EndsWith("\") = True Then
+        If myPath.EndsWith(Path.DirectorySeparatorChar) = True Then
             myNewDirectory = myPath & "Face-Import"
         Else
-            myNewDirectory = myPath & "\Face-Import"
+            myNewDirectory = myPath & Path.DirectorySeparatorChar & "Face-Import"
         End If
         If Directory.Exists(myNewDirectory) = False Then
             Directory.CreateDirectory(myNewDirectory)
@@ -85,9 +85,9 @@ Public Class Form1
                 If myFileList.Length > 0 Then
                     ListBox1.Items.Add("" & Now.ToString("HH:mm") & "：找到文件数（" & myFileList.Length.ToString() & "）")
                     ' The class name is the last segment of the subfolder path.
-                    myTitle = myDirectoryList(i).Substring(myDirectoryList(i).LastIndexOf("\") + 1)
+                    myTitle = myDirectoryList(i).Substring(myDirectoryList(i).LastIndexOf(Path.DirectorySeparatorChar) + 1)
                     For j = 0 To myFileList.Length - 1
-                        myFullName = myFileList(j).Substring(myFileList(j).LastIndexOf("\") + 1)
+                        myFullName = myFileList(j).Substring(myFileList(j).LastIndexOf(Path.DirectorySeparatorChar) + 1)
                         ' Only the first two dot-separated pieces are used: "Tom.jpg" sends "Tom"
                         ' to the site and keeps "jpg" as the extension.
                         myShortName = myFullName.Split(New Char() {CChar(".")})(0)
@@ -103,10 +103,10 @@ Public Class Form1
                         End If
                         Dim myFileName As String
 
-                        If myNewDirectory.EndsWith("\") = True Then
+                        If myNewDirectory.EndsWith(Path.DirectorySeparatorChar) = True Then
                             myFileName = myNewDirectory & NewFullName & "." & myExtName
                         Else
-                            myFileName = myNewDirectory & "\" & NewFullName & "." & myExtName
+                            myFileName = myNewDirectory & Path.DirectorySeparatorChar & NewFullName & "." & myExtName
                         End If
                         ' Two photos that map to the same name overwrite each other, and the last
                         ' one copied wins.
