@@ -89,13 +89,14 @@ Public Class Form1
                     For j = 0 To myFileList.Length - 1
                         myFullName = myFileList(j).Substring(myFileList(j).LastIndexOf(Path.DirectorySeparatorChar) + 1)
                         ' Only the first two dot-separated pieces are used: "Tom.jpg" sends "Tom"
-                        ' to the site and keeps "jpg" as the extension.
+                        ' to the site and keeps "jpg" as the extension; a name with no dot has none.
                         myShortName = myFullName.Split(New Char() {CChar(".")})(0)
-                        myExtName = myFullName.Split(New Char() {CChar(".")})(1)
+                        myExtName = (myFullName & ".").Split(New Char() {CChar(".")})(1)
                         NewFullName = GetMemberIDClassRoomIDName(myMemberUrl, myTitle, myShortName)
                         ' The reply becomes the file name, so an empty reply or one with
-                        ' characters Windows forbids in file names counts as a failure.
-                        If String.IsNullOrEmpty(NewFullName) = True OrElse NewFullName.IndexOfAny(Path.GetInvalidFileNameChars()) >= 0 Then
+                        ' characters Windows forbids in file names counts as a failure, and so
+                        ' does a file with no extension.
+                        If String.IsNullOrEmpty(NewFullName) = True OrElse NewFullName.IndexOfAny(Path.GetInvalidFileNameChars()) >= 0 OrElse myExtName = "" Then
                             ListBox1.Items.Add("" & Now.ToString("HH:mm") & "：转换文件（" & myTitle & "：" & myShortName & "）失败")
                             ListBox2.Items.Add("" & Now.ToString("HH:mm") & "：转换文件（" & myTitle & "：" & myShortName & "）失败")
                             myCuo += 1
@@ -166,12 +167,18 @@ Public Class Form1
     End Function
 
     Public Shared Function PostRemoteData(ByVal myAddress As String, ByVal myNameValueCollection As System.Collections.Specialized.NameValueCollection) As String
-        Dim myWebClient As New System.Net.WebClient
+        Using myWebClient As New System.Net.WebClient
 
-        ' Bytes outside ASCII become "?", which is an invalid file-name character, so such a reply
-        ' fails the check before copying.
-        Dim myReturnTest As String = System.Text.Encoding.ASCII.GetString(myWebClient.UploadValues(myAddress, myNameValueCollection))
-        Return myReturnTest
+            ' Bytes outside ASCII become "?", which is an invalid file-name character, so such a reply
+            ' fails the check before copying. A site that can't be reached or answers with an error
+            ' gives an empty reply, so the file is listed as a failure and the run goes on.
+            Try
+                Dim myReturnTest As String = System.Text.Encoding.ASCII.GetString(myWebClient.UploadValues(myAddress, myNameValueCollection))
+                Return myReturnTest
+            Catch ex As System.Net.WebException
+                Return ""
+            End Try
+        End Using
 
     End Function
 

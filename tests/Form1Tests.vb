@@ -17,7 +17,7 @@ Public Class Form1Tests
         Dim myPhotos As New Dictionary(Of String, String) From {
             {Path.Combine("大一班", "张三.jpg"), "1001_11.jpg"}, {Path.Combine("大一班", "李四.png"), "1002_11.png"},
             {Path.Combine("分园 · 大二班", "孙七.jpg"), "1003_12.jpg"}, {Path.Combine("school", "王五.jpg"), "1005_1.jpg"},
-            {Path.Combine("大一班", "赵六.jpg"), ""}}
+            {Path.Combine("大一班", "赵六.jpg"), ""}, {Path.Combine("分园 · 大二班", "周八"), ""}}
         For Each myPhoto In myPhotos
             Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(myPath, myPhoto.Key)))
             File.WriteAllText(Path.Combine(myPath, myPhoto.Key), myPhoto.Key)
@@ -34,10 +34,16 @@ Public Class Form1Tests
                 Next
                 Assert.Equal(4, Directory.GetFiles(Path.Combine(myPath, "Face-Import")).Length)
                 Dim myErrors = CType(myForm.Controls("ListBox2"), ListBox).Items
-                Assert.Equal(1, myErrors.Count)
-                Assert.EndsWith("：转换文件（大一班：赵六）失败", myErrors(0).ToString())
-                Assert.EndsWith("错误项目：1", myForm.Controls("Label7").Text)
+                Assert.Equal(2, myErrors.Count)
+                Assert.Contains(myErrors.Cast(Of String)(), Function(myError) myError.EndsWith("：转换文件（大一班：赵六）失败"))
+                Assert.Contains(myErrors.Cast(Of String)(), Function(myError) myError.EndsWith("：转换文件（分园 · 大二班：周八）失败"))
+                Assert.EndsWith("错误项目：2", myForm.Controls("Label7").Text)
             Next
+            ' Nothing listens on port 1: every photo is listed as a failure and the run ends.
+            myForm.Controls("TextBox2").Text = "127.0.0.1:1"
+            CType(myForm.Controls("Button1"), Button).PerformClick()
+            Assert.Equal(myPhotos.Count, CType(myForm.Controls("ListBox2"), ListBox).Items.Count)
+            Assert.EndsWith("错误项目：" & myPhotos.Count.ToString(), myForm.Controls("Label7").Text)
         Finally
             myForm.Close()
             mySite.Stop()
