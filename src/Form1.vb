@@ -173,8 +173,7 @@ Public Class Form1
             ' fails the check before copying. A site that can't be reached or answers with an error
             ' gives an empty reply, so the file is listed as a failure and the run goes on.
             Try
-                Dim myReturnTest As String = System.Text.Encoding.ASCII.GetString(myWebClient.UploadValues(myAddress, myNameValueCollection))
-                Return myReturnTest
+                Return System.Text.Encoding.ASCII.GetString(myWebClient.UploadValues(myAddress, myNameValueCollection))
             Catch ex As System.Net.WebException
                 Return ""
             End Try
@@ -184,10 +183,7 @@ Public Class Form1
 
 
     Private Function FindDirectoryList(ByVal myDirectory As String) As String()
-        Dim ListDirectories() As String
-
-        ListDirectories = Directory.GetDirectories(myDirectory)
-        Return ListDirectories
+        Return Directory.GetDirectories(myDirectory)
     End Function
 
 End Class
